@@ -79,15 +79,16 @@ Module Tests
     End Sub
 
     Sub StartWithoutWork()
-        Dim form = Open(Nothing)
-        Check(Message(form).Text.StartsWith("作業フォルダがありません。") AndAlso Message(form).ForeColor = Color.Red, "no red message: " & Message(form).Text)
-        Check(Not Button(form, "StartButton").Enabled, "開始 is enabled")
-        form.Dispose()
+        CheckRefused(Open(Nothing), "作業フォルダがありません。")
     End Sub
 
     Sub StartWithoutList()
-        Dim form = Open()
-        Check(Message(form).Text.StartsWith("リストファイルがありません。") AndAlso Message(form).ForeColor = Color.Red, "no red message: " & Message(form).Text)
+        CheckRefused(Open(), "リストファイルがありません。")
+    End Sub
+
+    ' Start shows the red message and leaves 開始 disabled.
+    Sub CheckRefused(form As MeinForm, red As String)
+        Check(Message(form).Text.StartsWith(red) AndAlso Message(form).ForeColor = Color.Red, "no red message: " & Message(form).Text)
         Check(Not Button(form, "StartButton").Enabled, "開始 is enabled")
         form.Dispose()
     End Sub

@@ -43,11 +43,10 @@ Public Class MeinForm
         End If
 
         Dim dirName As String
-        dirName = "C:\Documents and Settings\" & stUserName & "\Application Data\Adobe\"
 
 
         ' Only the first folder whose name contains "Illustrator" is used.
-        For Each dirName In System.IO.Directory.GetDirectories(dirName)
+        For Each dirName In System.IO.Directory.GetDirectories(stAdobeFolder)
             If 0 < InStr(dirName, "Illustrator") Then
                 stWorkspacesFolder = dirName & "\Workspaces"
                 Exit For

@@ -90,8 +90,7 @@ Public Class MeinForm
 
         'Excelを開く
         Dim XLApp As New Microsoft.Office.Interop.Excel.Application
-        Dim WbList As Microsoft.Office.Interop.Excel.Workbooks = XLApp.Workbooks
-        WbList.Open(stExcelFile)
+        XLApp.Workbooks.Open(stExcelFile)
         XLApp.Visible = False
 
         '現在のシート数取得
